@@ -52,6 +52,8 @@ Partial Public Class Mathcad_14
         ' local machine. Both use the same braced GUID.
         Key2 = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(name + "{" + t.GUID.ToString + "}")
         Key2.SetValue(Nothing, 0)
+        Key.Close()
+        Key2.Close()
 
     End Sub
 
