@@ -11,7 +11,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ComImport]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [Guid("83A33D62-27C5-11CE-BFD4-00400513BB57")]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumCoEdgesClass : IEnumCoEdges, EnumCoEdges

@@ -12,7 +12,7 @@ namespace SldWorks;
 [ComImport]
 [Guid("51EFB945-D449-11D3-AEBE-00C04F683CBA")]
 [ClassInterface(ClassInterfaceType.None)]
-[TypeLibType(18)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FHidden)]
 public class EnumComponentsClass : IEnumComponents, EnumComponents
 {
   [MethodImpl(MethodImplOptions.InternalCall)]

@@ -11,7 +11,7 @@ namespace SldWorks;
 
 [ComImport]
 [Guid("5B57E3BD-7139-11D3-AEA2-00C04F683CBA")]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumCurvesClass : IEnumCurves, EnumCurves
 {

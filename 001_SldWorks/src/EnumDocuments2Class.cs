@@ -12,7 +12,7 @@ namespace SldWorks;
 
 [ComImport]
 [Guid("FCE9FE1B-A6B2-4AB9-817D-D49F14E7F783")]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumDocuments2Class : IEnumDocuments2, EnumDocuments2
 {

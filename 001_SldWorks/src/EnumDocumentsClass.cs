@@ -10,7 +10,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ComImport]
-[TypeLibType(18)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FHidden)]
 [ClassInterface(ClassInterfaceType.None)]
 [Guid("83A33DB4-27C5-11CE-BFD4-00400513BB57")]
 public class EnumDocumentsClass : IEnumDocuments, EnumDocuments

@@ -11,7 +11,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ComImport]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [Guid("585A6A16-E95B-11D3-AEBC-00C04F603FAF")]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumDrSectionsClass : IEnumDrSections, EnumDrSections

@@ -10,7 +10,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ComImport]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ClassInterface(ClassInterfaceType.None)]
 [Guid("83A33D60-27C5-11CE-BFD4-00400513BB57")]
 public class EnumEdgesClass : IEnumEdges, EnumEdges

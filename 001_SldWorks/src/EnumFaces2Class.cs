@@ -12,7 +12,7 @@ namespace SldWorks;
 [ComImport]
 [ClassInterface(ClassInterfaceType.None)]
 [Guid("5F269D24-E7A6-45B4-8850-15983215B0FE")]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 public class EnumFaces2Class : IEnumFaces2, EnumFaces2
 {
   /// <summary>

@@ -12,7 +12,7 @@ namespace SldWorks;
 [ComImport]
 [Guid("83A33D5C-27C5-11CE-BFD4-00400513BB57")]
 [ClassInterface(ClassInterfaceType.None)]
-[TypeLibType(18)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FHidden)]
 public class EnumFacesClass : IEnumFaces, EnumFaces
 {
   [MethodImpl(MethodImplOptions.InternalCall)]

@@ -12,7 +12,7 @@ namespace SldWorks;
 [ComImport]
 [Guid("BAA5C9A5-CCE2-44D7-979A-88C1720F82AA")]
 [ClassInterface(ClassInterfaceType.None)]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 public class EnumLoops2Class : IEnumLoops2, EnumLoops2
 {
   /// <summary>

@@ -10,7 +10,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ComImport]
-[TypeLibType(18)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FHidden)]
 [Guid("83A33D5E-27C5-11CE-BFD4-00400513BB57")]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumLoopsClass : IEnumLoops, EnumLoops

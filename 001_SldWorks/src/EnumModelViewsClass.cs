@@ -12,7 +12,7 @@ namespace SldWorks;
 
 [ComImport]
 [Guid("83A33DB2-27C5-11CE-BFD4-00400513BB57")]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumModelViewsClass : IEnumModelViews, EnumModelViews
 {

@@ -10,7 +10,7 @@ using System.Runtime.InteropServices;
 #nullable disable
 namespace SldWorks;
 
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ClassInterface(ClassInterfaceType.None)]
 [Guid("54729B8F-4086-11D3-AE9B-00C04F683CBA")]
 [ComImport]

@@ -10,7 +10,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ComImport]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [Guid("83A33DCE-27C5-11CE-BFD4-00400513BB57")]
 [ClassInterface(ClassInterfaceType.None)]
 public class EnumSketchPointsClass : IEnumSketchPoints, EnumSketchPoints

@@ -10,7 +10,7 @@ using System.Runtime.InteropServices;
 namespace SldWorks;
 
 [ClassInterface(ClassInterfaceType.None)]
-[TypeLibType(2)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ComImport]
 [Guid("83A33DF0-27C5-11CE-BFD4-00400513BB57")]
 public class EnumSketchSegmentsClass : IEnumSketchSegments, EnumSketchSegments
