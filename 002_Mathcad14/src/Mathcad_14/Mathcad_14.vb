@@ -140,26 +140,26 @@ Partial Public Class Mathcad_14
     Sub AddMenus()
         Dim menuId As Integer
         ' The no-document menu uses 3. The other menus use 6 or 5, as chosen below.
-        Dim docType As Integer = 3
+        Dim position As Integer = 3
 
         'default menu when no documents are open
         menuId = SwConst.swDocumentTypes_e.swDocNONE
-        iSwApp.AddMenu(menuId, "Mathcad_14", docType)
+        iSwApp.AddMenu(menuId, "Mathcad_14", position)
         iSwApp.AddMenuItem2(menuId, addinID, "Mathcad@Mathcad_14", -1, "ShowPMP", "PMPEnable", "Displays the Property ManagerPage")
 
-        docType = 6
+        position = 6
 
         ' 5 is used only when a document is active and its first view is not minimized. Otherwise
         ' 6 stays.
         If Not iSwApp.ActiveDoc Is Nothing Then
             If Not iSwApp.ActiveDoc.GetFirstModelView.FrameState = SwConst.swWindowState_e.swWindowMinimized Then
-                docType = 5
+                position = 5
             End If
         End If
 
         'default menu for parts
         menuId = SwConst.swDocumentTypes_e.swDocPART
-        iSwApp.AddMenu(menuId, "Mathcad_14", docType)
+        iSwApp.AddMenu(menuId, "Mathcad_14", position)
         ' Each item names its callback and enable function as strings. Renaming MenuCallback,
         ' MenuEnable, ShowPMP or PMPEnable breaks these items.
         iSwApp.AddMenuItem2(menuId, addinID, " ", -1, "MenuCallback", "MenuEnable", "hint hint")
@@ -167,13 +167,13 @@ Partial Public Class Mathcad_14
 
         'default menu for assemblies
         menuId = SwConst.swDocumentTypes_e.swDocASSEMBLY
-        iSwApp.AddMenu(menuId, "Mathcad_14", docType)
+        iSwApp.AddMenu(menuId, "Mathcad_14", position)
         iSwApp.AddMenuItem2(menuId, addinID, " ", -1, "MenuCallback", "MenuEnable", "hint hint")
         iSwApp.AddMenuItem2(menuId, addinID, "Mathcad@Mathcad_14", -1, "ShowPMP", "PMPEnable", "Displays the Property ManagerPage")
 
         'default menu for drawings
         menuId = SwConst.swDocumentTypes_e.swDocDRAWING
-        iSwApp.AddMenu(menuId, "Mathcad_14", docType)
+        iSwApp.AddMenu(menuId, "Mathcad_14", position)
         iSwApp.AddMenuItem2(menuId, addinID, " ", -1, "MenuCallback", "MenuEnable", "hint hint")
         iSwApp.AddMenuItem2(menuId, addinID, "Mathcad@Mathcad_14", -1, "ShowPMP", "PMPEnable", "Displays the Property ManagerPage")
 
